@@ -513,9 +513,9 @@ Public Class FormMain
             Dim jisHoleMarkIndex = calloutFormatDatas.FindIndex(Function(data) data.Text.Contains("JIS-COUNT-DELIMITER="))
 
             If Not jisHoleMarkIndex = -1 Then '等しくないとき、つまりJIS-COUNT-DELIMITERキーが含まれているデータが見つかったとき
-                ' Replaces the current value inside that line with the textbox text. Example:
-                ' "JIS-COUNT-DELIMITER=A" with "B" typed becomes "JIS-COUNT-DELIMITER=B".
-                calloutFormatDatas(jisHoleMarkIndex).Text = Replace(calloutFormatDatas(jisHoleMarkIndex).Text, GetJisHoleMark(), TextBoxJISHoleMark.Text)
+                ' The value after the key becomes the textbox text; the key itself is kept. Example:
+                ' "JIS-COUNT-DELIMITER=-" with "×" typed becomes "JIS-COUNT-DELIMITER=×".
+                calloutFormatDatas(jisHoleMarkIndex).Text = Strings.Left(calloutFormatDatas(jisHoleMarkIndex).Text, InStr(calloutFormatDatas(jisHoleMarkIndex).Text, "JIS-COUNT-DELIMITER=") - 1) & "JIS-COUNT-DELIMITER=" & TextBoxJISHoleMark.Text
             End If
         End If
     End Sub
@@ -670,9 +670,10 @@ Public Class FormMain
     ''' </summary>
     Private Function GetReplaceText() As String
         ' InStr is 1-based and gives the position of the first ">", so Left keeps the tag
-        ' including its closing bracket. Example: "<MOD-DIAM>    Φ" gives "<MOD-DIAM>".
+        ' including its closing bracket. Example: "<MOD-DIAM>    Φ" gives "<MOD-DIAM>". A target
+        ' with no tag, such as "キリ", is searched as its own text.
         Dim iCode As Integer = InStr(ComboBoxReplaceTarget.Text, ">")
-        Return Strings.Left(ComboBoxReplaceTarget.Text, iCode)
+        Return If(iCode = 0, ComboBoxReplaceTarget.Text, Strings.Left(ComboBoxReplaceTarget.Text, iCode))
     End Function
 
     ''' <summary>
