@@ -6,7 +6,7 @@
 Public Class Dialogs
     Implements IDisposable
 
-    ''' <summary>"title: text" of each message box, in order.</summary>
+    ''' <summary>"title: text" of each message box, and "file dialog" for the file dialog, in order.</summary>
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly Answers As New Queue(Of String)
     Public FileToOpen As String
@@ -35,6 +35,7 @@ Public Class Dialogs
                         form.Close()
                     End If
                 Case "DialogForm"
+                    Messages.Add("file dialog")
                     If FileToOpen IsNot Nothing Then
                         form.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileToOpen
                         buttons.First(Function(b) b.Text = "Open").PerformClick()
