@@ -59,16 +59,15 @@ unsigned int GetPrivateProfileStringA(const char *section, const char *key, cons
                                       char *returned, unsigned int size, const char *fileName) {
     char path[4096], copy[4096];
     char *lines[MAX_LINES];
-    const char *found = deflt ? deflt : "";
+    snprintf(returned, size, "%s", deflt ? deflt : "");
     unix_path(fileName, path, sizeof path);
     int n = read_lines(path, lines), in = 0;
     for (int i = 0; i < n; i++) {
         int s = section_of(lines[i], section);
         if (s >= 0) { in = s; continue; }
         char *v = in ? value_of(lines[i], key, copy, sizeof copy) : NULL;
-        if (v) { snprintf(returned, size, "%s", v); found = NULL; break; }
+        if (v) { snprintf(returned, size, "%s", v); break; }
     }
-    if (found) snprintf(returned, size, "%s", found);
     for (int i = 0; i < n; i++) free(lines[i]);
     return size ? (unsigned int)strlen(returned) : 0;
 }
@@ -89,9 +88,9 @@ int WritePrivateProfileStringA(const char *section, const char *key, const char 
     }
     FILE *f = fopen(path, "w");
     if (!f) { for (int i = 0; i < n; i++) free(lines[i]); return 0; }
+    int keyAt = at >= 0 ? at : sectionEnd;  /* the key's line, or where it goes in its section */
     for (int i = 0; i <= n; i++) {
-        if (i == at) fprintf(f, "%s=%s\r\n", key, value);
-        if (at < 0 && i == sectionEnd) fprintf(f, "%s=%s\r\n", key, value);
+        if (i == keyAt) fprintf(f, "%s=%s\r\n", key, value);
         if (i < n && i != at) fprintf(f, "%s\r\n", lines[i]);
     }
     if (sectionEnd < 0) fprintf(f, "[%s]\r\n%s=%s\r\n", section, key, value);
