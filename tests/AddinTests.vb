@@ -11,13 +11,17 @@ Public Class AddinTests
     Private ReadOnly dialogs As New Dialogs()
 
     Public Sub New()
-        Registry.CurrentUser.DeleteSubKeyTree(ProductKey, False)
-        Registry.CurrentUser.DeleteSubKeyTree(CompatibilityKey, False)
+        DeleteLicenceKeys()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         dialogs.Dispose()
+        DeleteLicenceKeys()
+    End Sub
+
+    Private Shared Sub DeleteLicenceKeys()
         Registry.CurrentUser.DeleteSubKeyTree(ProductKey, False)
+        Registry.CurrentUser.DeleteSubKeyTree(CompatibilityKey, False)
     End Sub
 
     Private Function Product(name As String) As Object

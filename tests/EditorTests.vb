@@ -88,6 +88,14 @@ Public Class EditorTests
     Private Const Blind As String = "ブラインド/頂点指定/端サーフェス指定/オフセット開始サーフェス指定"
     Private Const Thru As String = "全貫通/次サーフェスまで"
 
+    ''' <summary>Writes a second calloutformat.txt, in its own folder as the file filter needs.</summary>
+    Private Function OtherCalloutFormat(lines As String()) As String
+        Dim other = Path.Combine(folder, "other", "calloutformat.txt")
+        Directory.CreateDirectory(Path.GetDirectoryName(other))
+        File.WriteAllLines(other, lines, SjisEncoding)
+        Return other
+    End Function
+
     Private Function SavedLines() As String()
         Return File.ReadAllLines(calloutFormat, SjisEncoding)
     End Function
@@ -284,9 +292,7 @@ Public Class EditorTests
 
     <Fact>
     Public Sub OpenLoadsTheChosenFile()
-        Dim other = Path.Combine(folder, "other", "calloutformat.txt")
-        Directory.CreateDirectory(Path.GetDirectoryName(other))
-        File.WriteAllLines(other, {"[JIS]", "HOLE-BLIND=<hw-diam> OTHER"}, SjisEncoding)
+        Dim other = OtherCalloutFormat({"[JIS]", "HOLE-BLIND=<hw-diam> OTHER"})
         WithEditor(Sub()
                        ChooseHole(Blind)
                        Click("ButtonDisplay")
@@ -332,9 +338,7 @@ Public Class EditorTests
 
     <Fact>
     Public Sub CloseAsksFirstAndStoresThePath()
-        Dim other = Path.Combine(folder, "other", "calloutformat.txt")
-        Directory.CreateDirectory(Path.GetDirectoryName(other))
-        File.Copy(calloutFormat, other)
+        Dim other = OtherCalloutFormat(Sample)
         WithEditor(Sub()
                        ChooseHole(Blind)
                        Click("ButtonDisplay")
