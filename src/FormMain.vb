@@ -448,7 +448,7 @@ Public Class FormMain
             Return Tools.CalloutFormatState.NotWritable
         Else
             calloutFormatDatas = GetCalloutFormatTextFromFile(Me.TextBoxCalloutFormatTextPath.Text)
-            GetJisHoleMark()
+            SetJisHoleMarkToTextBox()
             Return Tools.CalloutFormatState.Writable
         End If
     End Function
@@ -1162,7 +1162,6 @@ Public Class FormMain
     ''' <param name="e"></param>
     Private Sub ButtonRefreshFile_Click(sender As Object, e As EventArgs) Handles ButtonRefreshFile.Click
         Save()
-        NeedSaveCalloutFormat = False
         isEnable_RefreshFileButton(NeedSaveCalloutFormat)
     End Sub
 
@@ -1214,6 +1213,7 @@ Public Class FormMain
                 For Each data In calloutFormatDatas.Select(Function(d) d.Text).ToList
                     sw.WriteLine(data)
                 Next
+                NeedSaveCalloutFormat = False
                 MsgBox("calloutformat.txt を更新しました。", MsgBoxStyle.OkOnly, "穴寸法テキスト編集ツール")
             End Using
         End If

@@ -272,13 +272,10 @@ Public Class EditorTests
                        Find(Of TextBox)("TextBoxJISHoleMark").Text = " "
                        Click("ButtonRefreshFile")
                        Assert.Equal(original, File.ReadAllBytes(calloutFormat))
-                   End Sub)
-        WithEditor(Sub()
-                       ChooseHole(Blind)
-                       Click("ButtonDisplay")
-                       Click("ButtonApply")
+                       Assert.True(Find(Of Button)("ButtonRefreshFile").Enabled)
                        Find(Of TextBox)("TextBoxJISHoleMark").Text = "×"
                        Click("ButtonRefreshFile")
+                       Assert.False(Find(Of Button)("ButtonRefreshFile").Enabled)
                    End Sub)
         Assert.Equal({"穴寸法テキスト編集ツール: JIS穴数表記が空白です。表記文字を入力して下さい。",
                       "穴寸法テキスト編集ツール: calloutformat.txt を更新しました。"}, dialogs.Messages)
@@ -292,7 +289,7 @@ Public Class EditorTests
 
     <Fact>
     Public Sub OpenLoadsTheChosenFile()
-        Dim other = OtherCalloutFormat({"[JIS]", "HOLE-BLIND=<hw-diam> OTHER"})
+        Dim other = OtherCalloutFormat({"[JIS]", "JIS-COUNT-DELIMITER=・", "HOLE-BLIND=<hw-diam> OTHER"})
         WithEditor(Sub()
                        ChooseHole(Blind)
                        Click("ButtonDisplay")
@@ -305,6 +302,7 @@ Public Class EditorTests
                        End Using
                        Click("ButtonOpenCalloutFormatText")
                        Assert.Equal(other, Text("TextBoxCalloutFormatTextPath"))
+                       Assert.Equal("・", Text("TextBoxJISHoleMark"))
                        Click("ButtonDisplay")
                        Assert.Equal("<hw-diam> OTHER", Text("TextBoxEditor"))
                    End Sub)
