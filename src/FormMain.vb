@@ -10,6 +10,10 @@ Public Class FormMain
     Private Property NeedSaveCalloutFormat As Boolean
     Private Property EditorDisplayingData As Boolean
     ''' <summary>
+    ''' The search key of the entry that Display put in the editor; Apply writes that entry.
+    ''' </summary>
+    Private Property EditorDisplayingSearchText As String
+    ''' <summary>
     ''' Also used to recognise section headers when reading the file.
     ''' </summary>
     Private Property KIKAKU_1 As String()
@@ -635,19 +639,18 @@ Public Class FormMain
         Next
 
         If Trim(ComboBoxReplaceTarget.Text) = "" Then           '空白行を削除（置換対象が空白）
-            Dim i As Integer = calloutFormatLen
-            Do While i >= 1
+            Dim i As Integer = calloutFormatLen - 1
+            Do While i >= 0
                 Before = Replace(calloutFormatDatas(i).Text, vbTab, " ")
                 If Trim(Before) = "" Or Trim(Before) = ";\" Then
                     calloutFormatDatas.RemoveAt(i)
-                    If Trim(Before) = "" And i > 1 Then
+                    If Trim(Before) = "" And i > 0 Then
                         If Strings.Right(calloutFormatDatas(i - 1).Text, 2) = ";\" Then
                             calloutFormatDatas(i - 1).Text = Strings.Left(calloutFormatDatas(i - 1).Text, calloutFormatDatas(i - 1).Text.Length - 2)
                         End If
                     End If
-                Else
-                    i = i - 1
                 End If
+                i = i - 1
             Loop
         End If
 
@@ -738,9 +741,9 @@ Public Class FormMain
         End If
 
         Dim kikaku As String = ComboBox1_kikaku.Text
-        ' The search key is rebuilt from the current selections, not taken over from the one
-        ' Display used.
-        Dim StdLen As String = GetSearchText()
+        ' The countersink options do not clear the editor, so the key is the one Display used,
+        ' not one rebuilt from the current selections.
+        Dim StdLen As String = EditorDisplayingSearchText
         Dim ExcludeLen As Integer = Len(StdLen)
 
         For i = 0 To calloutFormatDatas.Count - 1
@@ -847,6 +850,7 @@ Public Class FormMain
                 TextBoxEditor.Text = Replace(TextBoxEditor.Text, ";\", vbNewLine)
                 ReplaceText()
                 EditorDisplayingData = True
+                EditorDisplayingSearchText = StdLen
                 Exit Sub
             End If
         Next
@@ -985,7 +989,7 @@ Public Class FormMain
         If GetSaraAnaOption() = SaraAnaOption.OptionNashi AndAlso CheckBoxNejiSukima.Checked AndAlso RadioButtonSaraZouka.Checked Then
             KeyText = ""
         End If
-        If GetSaraAnaOption() = SaraAnaOption.Uramen AndAlso RadioButtonSaraZaguri.Checked Then
+        If GetSaraAnaOption() = SaraAnaOption.Uramen AndAlso CheckBoxNejiSukima.Checked AndAlso RadioButtonSaraZaguri.Checked Then
             KeyText = "hcfs"
         End If
         If GetSaraAnaOption() = SaraAnaOption.Uramen AndAlso CheckBoxNejiSukima.Checked AndAlso RadioButtonSaraZouka.Checked Then

@@ -221,6 +221,7 @@ Public Class SwAddin
         Dim form As FormMain = New FormMain()
         ' Modal, so it returns only after the form closes.
         form.ShowDialog()
+        form.Dispose()
     End Sub
 
     Public Sub PririmexLkcheck()

@@ -20,6 +20,7 @@ Public Class EditorTests
         "COUNTERSINK-BLIND(csns)=<MOD-DIAM><hw-csdia> 皿;\",
         "<MOD-DIAM><hw-diam>",
         "TAP-DRILLTHRU(cstt)=<hw-threaddesc>",
+        "COUNTERSINK-BLIND(csfs)=<hw-fscsdia> 裏皿",
         "[ISO]",
         "HOLE-BLIND=<MOD-DIAM><hw-diam> キリ"}
 
@@ -160,6 +161,15 @@ Public Class EditorTests
                        Click("ButtonDisplay")
                        Assert.Equal({"<MOD-DIAM><hw-csdia> 皿", "<MOD-DIAM><hw-diam>"}, Find(Of TextBox)("TextBoxEditor").Lines)
                        Assert.Equal({"Φ<皿穴の直径> 皿", "Φ<直径>"}, Find(Of TextBox)("TextBoxConvertResult").Lines)
+
+                       ' The counterbore variant chosen under ねじすきま no longer counts once ねじすきま is off.
+                       Find(Of CheckBox)("CheckBoxNejiSukima").Checked = True
+                       Find(Of RadioButton)("RadioButtonSaraZaguri").Checked = True
+                       Find(Of CheckBox)("CheckBoxNejiSukima").Checked = False
+                       Find(Of CheckBox)("CheckBoxSaraAnaHyomen").Checked = False
+                       Find(Of CheckBox)("CheckBoxSaraAnaUramen").Checked = True
+                       Click("ButtonDisplay")
+                       Assert.Equal("<hw-fscsdia> 裏皿", Text("TextBoxEditor"))
                    End Sub)
         Assert.Empty(dialogs.Messages)
     End Sub
@@ -208,11 +218,21 @@ Public Class EditorTests
                        Click("ButtonDisplay")
                        Find(Of TextBox)("TextBoxEditor").Text = "A" & vbCrLf & "B" & vbCrLf & "C"
                        Click("ButtonApply")
+                       ' An option that keeps the editor open does not move Apply to another entry.
+                       Choose("ComboBox2_type", "皿穴")
+                       Choose("ComboBox5_oshidashi", Blind)
+                       Find(Of CheckBox)("CheckBoxSaraAnaHyomen").Checked = True
+                       Click("ButtonDisplay")
+                       Find(Of TextBox)("TextBoxEditor").Text = "X"
+                       Find(Of CheckBox)("CheckBoxSaraAnaHyomen").Checked = False
+                       Find(Of CheckBox)("CheckBoxSaraAnaUramen").Checked = True
+                       Click("ButtonApply")
                        Assert.True(Find(Of Button)("ButtonRefreshFile").Enabled)
                        Click("ButtonRefreshFile")
                    End Sub)
         Assert.Equal("穴寸法テキスト編集ツール: 穴寸法テキストを「表示」してから「適用」して下さい。", dialogs.Messages.First())
         Assert.Equal({"JIS-COUNT-DELIMITER=-", "HOLE-BLIND=A;\", "B;\", "C", "HOLE-THRU=<MOD-DIAM><hw-diam> キリ 通し"}, SavedLines().Skip(2).Take(5))
+        Assert.Equal({"COUNTERSINK-BLIND(csns)=X", "TAP-DRILLTHRU(cstt)=<hw-threaddesc>", "COUNTERSINK-BLIND(csfs)=<hw-fscsdia> 裏皿"}, SavedLines().Skip(8).Take(3))
     End Sub
 
     Private Sub ReplaceAll(scope As String, target As String, replacement As String)
