@@ -93,17 +93,17 @@ Public Class FormMain
         }
 
         '規格
-        KIKAKU_1 = {"JIS", "ISO", "ANSI INCH", "ANSI METRIC"}
+        KIKAKU_1 = {Tools.STANDARD_JIS, Tools.STANDARD_ISO, Tools.STANDARD_ANSI_INCH, Tools.STANDARD_ANSI_METRIC}
         '穴タイプ
-        Dim TYPE_0 As String() = {"座ぐり穴", "皿穴", "穴", "ねじ穴-ストレート", "ねじ穴-テーパ", "座ぐりスロット", "皿穴スロット", "スロット"}
+        Dim TYPE_0 As String() = {Tools.TYPE_ZAGURIANA, Tools.TYPE_SARAANA, Tools.TYPE_ANA, Tools.TYPE_NEJIANA_STRAIGHT, Tools.TYPE_NEJIANA_TAPER, Tools.TYPE_ZAGURI_SLOT, Tools.TYPE_SARAANA_SLOT, Tools.TYPE_SLOT}
         '種類
-        Dim SHYURUI_0 As String() = {"ねじすきま/ねじ下穴ドリル/ドリルサイズ/ダウエル穴(はめあい無し)", "ダウエル穴(はめあい)"}
+        Dim SHYURUI_0 As String() = {Tools.SYURUI_HAMEAI_NASHI, Tools.SYURUI_HAMEAI}
         'はめあい
-        Dim HAMEAI_0 As String() = {"ユーザー定義", "すきまばめ", "中間ばめ", "しまりばめ"}
+        Dim HAMEAI_0 As String() = {Tools.HAMEAI_USER, Tools.HAMEAI_SUKIMA, Tools.HAMEAI_TYUKAN, Tools.HAMEAI_SHIMARI}
         '押出しタイプ：穴の場合
-        Dim NEJI_3 As String() = {"ブラインド/頂点指定/端サーフェス指定/オフセット開始サーフェス指定", "全貫通/次サーフェスまで"}
+        Dim NEJI_3 As String() = {Tools.OSHIDASHI_BLIND, Tools.OSHIDASHI_ZENKANTSU}
         '押出しタイプ：ねじ穴の場合
-        Dim NEJI_4 As String() = {"ブラインド", "全貫通/次サーフェスまで"}
+        Dim NEJI_4 As String() = {Tools.NEJI_BLIND, Tools.NEJI_ZENKANTSU}
 
         '規格
         ComboBox1_kikaku.Items.Clear()
@@ -149,7 +149,7 @@ Public Class FormMain
         '一括置換フォーム
         ComboBoxReplaceTarget.SelectedIndex = -1
         'calloutformat.txtを前回からの引き継ぎで開く
-        Dim lastCalloutFormatTxt = Tools.fncSysIniRead("General", "lastCalloutFormatPath", Tools.GetIniFilePath, "")
+        Dim lastCalloutFormatTxt = Tools.fncSysIniRead(Tools.INI_SECTION_GENERAL, Tools.INI_KEY_LAST_CALLOUT_FORMAT_PATH, Tools.GetIniFilePath, "")
         ' The path stored on close is restored here and reloaded if the file is writable.
         TextBoxCalloutFormatTextPath.Text = lastCalloutFormatTxt
         If TryLoadCalloutFormatText() Then
@@ -219,7 +219,7 @@ Public Class FormMain
 
         ' 穴 goes through 種類, and possibly はめあい, before 押出し状態. Every other type goes straight to
         ' 押出し状態.
-        If ComboBox2_type.Text = "穴" Then
+        If ComboBox2_type.Text = Tools.TYPE_ANA Then
 
             ComboBox3_shyrui.SelectedIndex = -1
             ComboBox3_shyrui.Enabled = True
@@ -231,8 +231,8 @@ Public Class FormMain
 
         End If
 
-        If ComboBox2_type.Text = "皿穴" Or
-           ComboBox2_type.Text = "皿穴スロット" Then
+        If ComboBox2_type.Text = Tools.TYPE_SARAANA Or
+           ComboBox2_type.Text = Tools.TYPE_SARAANA_SLOT Then
 
             CheckBoxNejiSukima.Enabled = True
         Else
@@ -260,7 +260,7 @@ Public Class FormMain
         'オプション項目初期化
         ResetSaraAnaOptions()
 
-        If ComboBox3_shyrui.Text = "ダウエル穴(はめあい)" Then
+        If ComboBox3_shyrui.Text = Tools.SYURUI_HAMEAI Then
             ComboBox4_hameai.SelectedIndex = -1
             ComboBox4_hameai.Enabled = True
         Else
@@ -309,22 +309,22 @@ Public Class FormMain
 
         ' ResetSaraAnaOptions above disabled ねじすきま, so it is enabled again here for the
         ' countersink types.
-        If ComboBox2_type.Text = "皿穴" Or
-           ComboBox2_type.Text = "皿穴スロット" Then
+        If ComboBox2_type.Text = Tools.TYPE_SARAANA Or
+           ComboBox2_type.Text = Tools.TYPE_SARAANA_SLOT Then
 
             CheckBoxNejiSukima.Enabled = True
         End If
 
         ' ねじ is offered only for a straight tapped hole through all. The blind straight tapped
         ' hole gets its ねじ山 list here, with entries different from those set in the ねじ handler.
-        If ComboBox5_oshidashi.Text = "全貫通/次サーフェスまで" And
-            ComboBox2_type.Text = "ねじ穴-ストレート" Then
+        If ComboBox5_oshidashi.Text = Tools.OSHIDASHI_ZENKANTSU And
+            ComboBox2_type.Text = Tools.TYPE_NEJIANA_STRAIGHT Then
             ComboBox6_neji.SelectedIndex = -1
             ComboBox6_neji.Enabled = True
         Else
-            If ComboBox5_oshidashi.Text = "ブラインド/頂点指定/端サーフェス指定/オフセット開始サーフェス指定" And
-                ComboBox2_type.Text = "ねじ穴-ストレート" Then
-                Dim NEJIYAMA_1 As String() = {"ねじ山削除", "ねじ下穴ドリル直径/ねじ山"}
+            If ComboBox5_oshidashi.Text = Tools.OSHIDASHI_BLIND And
+                ComboBox2_type.Text = Tools.TYPE_NEJIANA_STRAIGHT Then
+                Dim NEJIYAMA_1 As String() = {Tools.NEJIYAMA_SAKUJO, Tools.NEJIYAMA_DRILL_NEJIYAMA}
                 ComboBox7_nejiyama.Items.Clear()
                 ComboBox7_nejiyama.Items.AddRange(NEJIYAMA_1)
                 ComboBox7_nejiyama.SelectedIndex = -1
@@ -347,7 +347,7 @@ Public Class FormMain
         ResetSaraAnaOptions()
 
         If ComboBox6_neji.Text <> "" Then
-            Dim NEJIYAMA_1 As String() = {"ねじ山削除/ねじ下穴ドリル直径", "ねじ山"}
+            Dim NEJIYAMA_1 As String() = {Tools.NEJIYAMA_SAKUJO_DRILL, Tools.NEJIYAMA_NEJIYAMA}
 
             ComboBox7_nejiyama.Items.Clear()
             ComboBox7_nejiyama.Items.AddRange(NEJIYAMA_1)
@@ -409,7 +409,7 @@ Public Class FormMain
         End If
 
         Dim openFileDialog As System.Windows.Forms.OpenFileDialog = New OpenFileDialog With {
-            .Filter = "calloutformat.txt|calloutformat.txt"
+            .Filter = Tools.CALLOUT_FORMAT_NAME & "|" & Tools.CALLOUT_FORMAT_NAME
         }
 
         If openFileDialog.ShowDialog = DialogResult.OK Then
@@ -433,7 +433,7 @@ Public Class FormMain
     ''' [JIS穴数記号]に値をセット
     ''' </summary>
     Private Sub SetJisHoleMarkToTextBox()
-        If ComboBox1_kikaku.Text = "JIS" Then
+        If ComboBox1_kikaku.Text = Tools.STANDARD_JIS Then
             TextBoxJISHoleMark.Text = GetJisHoleMark()
             TextBoxJISHoleMark.Enabled = True
         Else
@@ -499,27 +499,27 @@ Public Class FormMain
     Private Function GetJisHoleMark() As String
         ' The first line containing the key anywhere wins. The result is that line with the key
         ' text removed, then trimmed.
-        Dim jisHoleMark = calloutFormatDatas.FirstOrDefault(Function(data) data.Text.Contains("JIS-COUNT-DELIMITER=")) 'JIS-COUNT-DELIMITERキーが含まれているデータを取得
+        Dim jisHoleMark = calloutFormatDatas.FirstOrDefault(Function(data) data.Text.Contains(Tools.JIS_HOLE_MARK_KEY)) 'JIS-COUNT-DELIMITERキーが含まれているデータを取得
 
         If jisHoleMark Is Nothing Then
             Return ""
         End If
 
         '[JIS-COUNT-DELIMITER=]以降の値を取得
-        Return Trim(Replace(jisHoleMark.Text, "JIS-COUNT-DELIMITER=", ""))
+        Return Trim(Replace(jisHoleMark.Text, Tools.JIS_HOLE_MARK_KEY, ""))
     End Function
 
     ''' <summary>
     ''' 「JIS穴数記号」テキストに入力された値をプログラム上で持っている<see cref="calloutFormatDatas"/>に反映させる
     ''' </summary>
     Private Sub ApplyJisHoleMark()
-        If ComboBox1_kikaku.Text = "JIS" Then
-            Dim jisHoleMarkIndex = calloutFormatDatas.FindIndex(Function(data) data.Text.Contains("JIS-COUNT-DELIMITER="))
+        If ComboBox1_kikaku.Text = Tools.STANDARD_JIS Then
+            Dim jisHoleMarkIndex = calloutFormatDatas.FindIndex(Function(data) data.Text.Contains(Tools.JIS_HOLE_MARK_KEY))
 
             If Not jisHoleMarkIndex = -1 Then '等しくないとき、つまりJIS-COUNT-DELIMITERキーが含まれているデータが見つかったとき
                 ' The value after the key becomes the textbox text; the key itself is kept. Example:
                 ' "JIS-COUNT-DELIMITER=-" with "×" typed becomes "JIS-COUNT-DELIMITER=×".
-                calloutFormatDatas(jisHoleMarkIndex).Text = Strings.Left(calloutFormatDatas(jisHoleMarkIndex).Text, InStr(calloutFormatDatas(jisHoleMarkIndex).Text, "JIS-COUNT-DELIMITER=") - 1) & "JIS-COUNT-DELIMITER=" & TextBoxJISHoleMark.Text
+                calloutFormatDatas(jisHoleMarkIndex).Text = Strings.Left(calloutFormatDatas(jisHoleMarkIndex).Text, InStr(calloutFormatDatas(jisHoleMarkIndex).Text, Tools.JIS_HOLE_MARK_KEY) - 1) & Tools.JIS_HOLE_MARK_KEY & TextBoxJISHoleMark.Text
             End If
         End If
     End Sub
@@ -882,42 +882,42 @@ Public Class FormMain
     ''' <returns></returns>
     Private Function GetHoleTypeOption() As String
         Select Case ComboBox2_type.Text
-            Case "座ぐり穴"
-                Return "COUNTERBORE"
+            Case Tools.TYPE_ZAGURIANA
+                Return Tools.SEARCHTEXT1_COUNTERBORE
 
-            Case "皿穴"
-                Return "COUNTERSINK"
+            Case Tools.TYPE_SARAANA
+                Return Tools.SEARCHTEXT1_COUNTERSINK
 
-            Case "穴"
+            Case Tools.TYPE_ANA
                 ' For 穴 the code comes from はめあい. When 種類 is not the dowel-fit entry, はめあい stays
                 ' empty and HOLE is returned.
                 Select Case ComboBox4_hameai.Text
-                    Case "ユーザー定義"
-                        Return "DOWEL-NOMINAL"
-                    Case "すきまばめ"
-                        Return "DOWEL-CLEARANCE"
-                    Case "中間ばめ"
-                        Return "DOWEL-TRANSITIONAL"
-                    Case "しまりばめ"
-                        Return "DOWEL-PRESS"
+                    Case Tools.HAMEAI_USER
+                        Return Tools.SEARCHTEXT1_DOWEL_NOMINAL
+                    Case Tools.HAMEAI_SUKIMA
+                        Return Tools.SEARCHTEXT1_DOWEL_CLEARANCE
+                    Case Tools.HAMEAI_TYUKAN
+                        Return Tools.SEARCHTEXT1_DOWEL_TRANSITIONAL
+                    Case Tools.HAMEAI_SHIMARI
+                        Return Tools.SEARCHTEXT1_DOWEL_PRESS
                     Case Else
-                        Return "HOLE"
+                        Return Tools.SEARCHTEXT1_HOLE
                 End Select
 
-            Case "ねじ穴-テーパ"
-                Return "PTAP"
+            Case Tools.TYPE_NEJIANA_TAPER
+                Return Tools.SEARCHTEXT1_PTAP
 
-            Case "スロット"
-                Return "SLOT"
+            Case Tools.TYPE_SLOT
+                Return Tools.SEARCHTEXT1_SLOT
 
-            Case "座ぐりスロット"
-                Return "SLOT-COUNTERBORE"
+            Case Tools.TYPE_ZAGURI_SLOT
+                Return Tools.SEARCHTEXT1_SLOT_COUNTERBORE
 
-            Case "皿穴スロット"
-                Return "SLOT-COUNTERSINK"
+            Case Tools.TYPE_SARAANA_SLOT
+                Return Tools.SEARCHTEXT1_SLOT_COUNTERSINK
 
-            Case "ねじ穴-ストレート"
-                Return "TAP"
+            Case Tools.TYPE_NEJIANA_STRAIGHT
+                Return Tools.SEARCHTEXT1_TAP
 
             Case Else
                 Return ""
@@ -930,16 +930,16 @@ Public Class FormMain
     ''' <returns></returns>
     Private Function GetOshidashiOption() As String
         Select Case ComboBox5_oshidashi.Text
-            Case "ブラインド/頂点指定/端サーフェス指定/オフセット開始サーフェス指定"
-                Return "BLIND"
+            Case Tools.OSHIDASHI_BLIND
+                Return Tools.SEARCHTEXT2_BLIND
 
-            Case "全貫通/次サーフェスまで"
+            Case Tools.OSHIDASHI_ZENKANTSU
                 ' For ねじ穴-ストレート, THRU is returned only when ねじ is 全貫通/次サーフェスまで and ねじ山 is
                 ' ねじ山削除/ねじ下穴ドリル直径. Any other pair gives DRILLTHRU.
-                If ComboBox2_type.Text = "ねじ穴-ストレート" AndAlso (ComboBox6_neji.Text <> "全貫通/次サーフェスまで" OrElse ComboBox7_nejiyama.Text <> "ねじ山削除/ねじ下穴ドリル直径") Then
-                    Return "DRILLTHRU"
+                If ComboBox2_type.Text = Tools.TYPE_NEJIANA_STRAIGHT AndAlso (ComboBox6_neji.Text <> Tools.NEJI_ZENKANTSU OrElse ComboBox7_nejiyama.Text <> Tools.NEJIYAMA_SAKUJO_DRILL) Then
+                    Return Tools.SEARCHTEXT2_DRILLTHRU
                 Else
-                    Return "THRU"
+                    Return Tools.SEARCHTEXT2_THRU
                 End If
 
             Case Else
@@ -961,77 +961,77 @@ Public Class FormMain
         End If
 
         If GetSaraAnaOption() = SaraAnaOption.Hyomen AndAlso CheckBoxNejiSukima.Checked = False Then
-            KeyText = "csns"
+            KeyText = Tools.KEY_HYOMEN
         End If
         If GetSaraAnaOption() = SaraAnaOption.Uramen AndAlso CheckBoxNejiSukima.Checked = False Then
-            KeyText = "csfs"
+            KeyText = Tools.KEY_URAMEN
         End If
         If GetSaraAnaOption() = SaraAnaOption.Kubishita AndAlso CheckBoxNejiSukima.Checked = False Then
-            KeyText = "csms"
+            KeyText = Tools.KEY_KUBISHITA
         End If
         If GetSaraAnaOption() = SaraAnaOption.HyomenUramen AndAlso CheckBoxNejiSukima.Checked = False Then
-            KeyText = "csnf"
+            KeyText = Tools.KEY_HYOMEN_URAMEN
         End If
         If GetSaraAnaOption() = SaraAnaOption.HyomenKubishita AndAlso CheckBoxNejiSukima.Checked = False Then
-            KeyText = "csnm"
+            KeyText = Tools.KEY_HYOMEN_KUBISHITA
         End If
         If GetSaraAnaOption() = SaraAnaOption.UramenKubishita AndAlso CheckBoxNejiSukima.Checked = False Then
-            KeyText = "csmf"
+            KeyText = Tools.KEY_KUBISHITA_URAMEN
         End If
         If GetSaraAnaOption() = SaraAnaOption.HyomenUramenKubishita AndAlso CheckBoxNejiSukima.Checked = False Then
-            KeyText = "csal"
+            KeyText = Tools.KEY_HYOMEN_KUBISHITA_URAMEN
         End If
 
         ' The ねじすきま cases come after the plain ones and override them.
         If GetSaraAnaOption() = SaraAnaOption.OptionNashi AndAlso CheckBoxNejiSukima.Checked AndAlso RadioButtonSaraZaguri.Checked Then
-            KeyText = "headclr"
+            KeyText = Tools.KEY_ZOUKA_ZAGURI
         End If
         If GetSaraAnaOption() = SaraAnaOption.OptionNashi AndAlso CheckBoxNejiSukima.Checked AndAlso RadioButtonSaraZouka.Checked Then
             KeyText = ""
         End If
         If GetSaraAnaOption() = SaraAnaOption.Uramen AndAlso CheckBoxNejiSukima.Checked AndAlso RadioButtonSaraZaguri.Checked Then
-            KeyText = "hcfs"
+            KeyText = Tools.KEY_ZOUKA_ZAGURI_URAMEN
         End If
         If GetSaraAnaOption() = SaraAnaOption.Uramen AndAlso CheckBoxNejiSukima.Checked AndAlso RadioButtonSaraZouka.Checked Then
-            KeyText = "csfs"
+            KeyText = Tools.KEY_ZOUKA_SARAANA_URAMEN
         End If
 
         ' For ねじ穴-ストレート the key is prefixed or replaced. Example: ブラインド…, ねじ下穴ドリル直径/ねじ山 and 表面の皿穴
         ' give "ct" & "csns", so the search text is "TAP-BLIND(ctcsns)=".
-        If ComboBox2_type.Text = "ねじ穴-ストレート" Then
-            If ComboBox5_oshidashi.Text = "ブラインド/頂点指定/端サーフェス指定/オフセット開始サーフェス指定" Then
-                If ComboBox7_nejiyama.Text = "ねじ下穴ドリル直径/ねじ山" Then
+        If ComboBox2_type.Text = Tools.TYPE_NEJIANA_STRAIGHT Then
+            If ComboBox5_oshidashi.Text = Tools.OSHIDASHI_BLIND Then
+                If ComboBox7_nejiyama.Text = Tools.NEJIYAMA_DRILL_NEJIYAMA Then
                     ' The "ct" prefix is added only with no countersink option or with 表面 alone.
                     If GetSaraAnaOption() = SaraAnaOption.OptionNashi OrElse GetSaraAnaOption() = SaraAnaOption.Hyomen Then
-                        KeyText = "ct" & KeyText
+                        KeyText = Tools.KEY_SUFFIX_TAP_ALL_BLI_YAMA & KeyText
                     End If
                 End If
             End If
 
-            If ComboBox5_oshidashi.Text = "全貫通/次サーフェスまで" Then
-                If ComboBox6_neji.Text = "全貫通/次サーフェスまで" Then
-                    If ComboBox7_nejiyama.Text = "ねじ山削除/ねじ下穴ドリル直径" Then
-                        KeyText = "tt" & KeyText
+            If ComboBox5_oshidashi.Text = Tools.OSHIDASHI_ZENKANTSU Then
+                If ComboBox6_neji.Text = Tools.NEJI_ZENKANTSU Then
+                    If ComboBox7_nejiyama.Text = Tools.NEJIYAMA_SAKUJO_DRILL Then
+                        KeyText = Tools.KEY_SUFFIX_TAP_ZEN_ZEN_SAKU & KeyText
                     End If
                     ' Here the key is replaced, not prefixed. Options other than the four listed
                     ' keep the value built above.
-                    If Me.ComboBox7_nejiyama.Text = "ねじ山" Then
+                    If Me.ComboBox7_nejiyama.Text = Tools.NEJIYAMA_NEJIYAMA Then
                         Select Case Me.GetSaraAnaOption()
                             Case SaraAnaOption.OptionNashi
-                                KeyText = "cstt"
+                                KeyText = Tools.KEY_TAP_ZEN_ZEN_NASHI
                             Case SaraAnaOption.Hyomen
-                                KeyText = "cttcsns"
+                                KeyText = Tools.KEY_TAP_ZEN_ZEN_HYO
                             Case SaraAnaOption.Uramen
-                                KeyText = "ctcsfs"
+                                KeyText = Tools.KEY_TAP_ZEN_ZEN_URA
                             Case SaraAnaOption.HyomenUramen
-                                KeyText = "ctcsnf"
+                                KeyText = Tools.KEY_TAP_ZEN_ZEN_HYO_URA
                         End Select
                     End If
                 End If
 
-                If Me.ComboBox6_neji.Text = "ブラインド" Then
-                    If Me.ComboBox7_nejiyama.Text = "ねじ山" Then
-                        KeyText = "ct" & KeyText
+                If Me.ComboBox6_neji.Text = Tools.NEJI_BLIND Then
+                    If Me.ComboBox7_nejiyama.Text = Tools.NEJIYAMA_NEJIYAMA Then
+                        KeyText = Tools.KEY_SUFFIX_TAP_ALL_BLI_YAMA & KeyText
                     End If
                 End If
             End If
@@ -1183,7 +1183,7 @@ Public Class FormMain
         If Tools.IsFileWritable(Me.TextBoxCalloutFormatTextPath.Text) Then
             ' Checked only when JIS is selected, because ApplyJisHoleMark changes the list only in
             ' that case.
-            If Me.ComboBox1_kikaku.Text = "JIS" AndAlso Trim(Me.TextBoxJISHoleMark.Text) = "" Then
+            If Me.ComboBox1_kikaku.Text = Tools.STANDARD_JIS AndAlso Trim(Me.TextBoxJISHoleMark.Text) = "" Then
                 MsgBox("JIS穴数表記が空白です。表記文字を入力して下さい。", MsgBoxStyle.Critical, "穴寸法テキスト編集ツール")
                 Return
             End If
@@ -1225,7 +1225,7 @@ Public Class FormMain
 
     Private Sub FormMain_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
         ' Stored for FormMain_Load to reopen next time; an empty path is stored as well.
-        Tools.fncWriteValueString("General", "lastCalloutFormatPath", TextBoxCalloutFormatTextPath.Text, Tools.GetIniFilePath)
+        Tools.fncWriteValueString(Tools.INI_SECTION_GENERAL, Tools.INI_KEY_LAST_CALLOUT_FORMAT_PATH, TextBoxCalloutFormatTextPath.Text, Tools.GetIniFilePath)
     End Sub
 
     Private Sub FormMain_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
