@@ -583,15 +583,15 @@ Public Class FormMain
         End If
 
         Dim kikaku As String = ComboBox1_kikaku.Text
-        Dim StdLen As String = ""
+        Dim SearchText As String = ""
 
-        ' StdLen stays empty for the 規格 scope, which selects the branch that ignores prefixes.
+        ' SearchText stays empty for the 規格 scope, which selects the branch that ignores prefixes.
         If RadioButtonReplaceTypeAna.Checked Then
-            StdLen = GetHoleTypeOption()
+            SearchText = GetHoleTypeOption()
         ElseIf RadioButtonReplaceTypeOshidashi.Checked Then
-            StdLen = GetHoleTypeOption() & "-" & GetOshidashiOption()
+            SearchText = GetHoleTypeOption() & "-" & GetOshidashiOption()
         End If
-        Dim ExcludeLen As Integer = Len(StdLen)
+        Dim ExcludeLen As Integer = Len(SearchText)
 
         Dim calloutFormatLen As Integer = calloutFormatDatas.Count
         Dim ReplaceCnt As Integer = 0
@@ -599,11 +599,11 @@ Public Class FormMain
 
         For i = 0 To calloutFormatDatas.Count - 1
             If calloutFormatDatas(i).Standard = kikaku Then
-                If StdLen <> "" Then
+                If SearchText <> "" Then
                     ' This is a prefix match. "SLOT" also covers lines starting
                     ' "SLOT-COUNTERBORE", and "COUNTERSINK-BLIND" covers every bracketed key
                     ' variant of that entry.
-                    If Strings.Left(calloutFormatDatas(i).Text, ExcludeLen) = StdLen Then
+                    If Strings.Left(calloutFormatDatas(i).Text, ExcludeLen) = SearchText Then
                         Before = calloutFormatDatas(i).Text
                         calloutFormatDatas(i).Text = Replace(calloutFormatDatas(i).Text, GetReplaceText(), ComboBoxReplaceResultText.Text)
                         ' This counts changed lines, not occurrences: a line holding the target
@@ -675,8 +675,8 @@ Public Class FormMain
         ' InStr is 1-based and gives the position of the first ">", so Left keeps the tag
         ' including its closing bracket. Example: "<MOD-DIAM>    Φ" gives "<MOD-DIAM>". A target
         ' with no tag, such as "キリ", is searched as its own text.
-        Dim iCode As Integer = InStr(ComboBoxReplaceTarget.Text, ">")
-        Return If(iCode = 0, ComboBoxReplaceTarget.Text, Strings.Left(ComboBoxReplaceTarget.Text, iCode))
+        Dim tagEnd As Integer = InStr(ComboBoxReplaceTarget.Text, ">")
+        Return If(tagEnd = 0, ComboBoxReplaceTarget.Text, Strings.Left(ComboBoxReplaceTarget.Text, tagEnd))
     End Function
 
     ''' <summary>
@@ -743,12 +743,12 @@ Public Class FormMain
         Dim kikaku As String = ComboBox1_kikaku.Text
         ' The countersink options do not clear the editor, so the key is the one Display used,
         ' not one rebuilt from the current selections.
-        Dim StdLen As String = EditorDisplayingSearchText
-        Dim ExcludeLen As Integer = Len(StdLen)
+        Dim SearchText As String = EditorDisplayingSearchText
+        Dim ExcludeLen As Integer = Len(SearchText)
 
         For i = 0 To calloutFormatDatas.Count - 1
             If calloutFormatDatas(i).Standard = kikaku Then
-                If Strings.Left(calloutFormatDatas(i).Text, ExcludeLen) = StdLen Then
+                If Strings.Left(calloutFormatDatas(i).Text, ExcludeLen) = SearchText Then
                     Dim CalloutOriginalData As String = calloutFormatDatas(i).Text
                     ' The matched first line is removed, then the line now at the same index is
                     ' removed as long as the last removed line ended with ";\". This clears the
@@ -761,7 +761,7 @@ Public Class FormMain
                     ' Only the first line carries the key prefix, and every line but the last gets
                     ' ";\" back. Example: editor lines "A", "B", "C" under key "HOLE-BLIND="
                     ' become "HOLE-BLIND=A;\", "B;\" and "C".
-                    calloutFormatDatas.Insert(i, New CalloutFormatData(kikaku, StdLen & TextBoxEditor.Lines.FirstOrDefault() & If(TextBoxEditor.Lines.Count > 1, ";\", "")))
+                    calloutFormatDatas.Insert(i, New CalloutFormatData(kikaku, SearchText & TextBoxEditor.Lines.FirstOrDefault() & If(TextBoxEditor.Lines.Count > 1, ";\", "")))
                     If TextBoxEditor.Lines.Count > 1 Then
                         For j = 1 To TextBoxEditor.Lines.Count - 1
                             calloutFormatDatas.Insert(i + j, New CalloutFormatData(kikaku, TextBoxEditor.Lines(j) & If(TextBoxEditor.Lines.Count - 1 > j, ";\", "")))
@@ -828,14 +828,14 @@ Public Class FormMain
         End If
 
         Dim kikaku As String = ComboBox1_kikaku.Text
-        Dim StdLen As String = GetSearchText()
-        Dim ExcludeLen As Integer = Len(StdLen)
+        Dim SearchText As String = GetSearchText()
+        Dim ExcludeLen As Integer = Len(SearchText)
 
         TextBoxEditor.Text = ""
         TextBoxConvertResult.Text = ""
 
         For i = 0 To calloutFormatDatas.Count - 1
-            If calloutFormatDatas(i).Standard = kikaku AndAlso Strings.Left(calloutFormatDatas(i).Text, ExcludeLen) = StdLen Then
+            If calloutFormatDatas(i).Standard = kikaku AndAlso Strings.Left(calloutFormatDatas(i).Text, ExcludeLen) = SearchText Then
                 ' Mid is 1-based, so ExcludeLen + 1 is the first character after the key prefix.
                 TextBoxEditor.Text = Mid(calloutFormatDatas(i).Text, ExcludeLen + 1)
                 ' A trailing ";\" means the entry continues on the next line. Advancing i here
@@ -850,7 +850,7 @@ Public Class FormMain
                 TextBoxEditor.Text = Replace(TextBoxEditor.Text, ";\", vbNewLine)
                 ReplaceText()
                 EditorDisplayingData = True
-                EditorDisplayingSearchText = StdLen
+                EditorDisplayingSearchText = SearchText
                 Exit Sub
             End If
         Next
