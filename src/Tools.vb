@@ -154,25 +154,25 @@ Module Tools
     End Function
 
     Public Function fncSysIniRead(strWkKbn As String, strWkKey As String, strIniFileName As String, defaultValue As String) As String
-        Dim wV1 As String
-        Dim wV2 As Short, wV3 As String, wV4 As Short
+        Dim returnedString As String
+        Dim bufferSize As Short, missingMark As String
         ''*** データ読み出し ***
-        wV1 = New String(Chr(0), 512)
-        wV2 = 512
+        returnedString = New String(Chr(0), 512)
+        bufferSize = 512
         ' "ERR" marks a missing key. A stored value that is literally "ERR" is read as missing and
         ' overwritten with the default.
-        wV3 = "ERR"
-        wV4 = GetPrivateProfileString(strWkKbn, strWkKey, wV3, wV1, wV2, strIniFileName + Chr(0))
+        missingMark = "ERR"
+        GetPrivateProfileString(strWkKbn, strWkKey, missingMark, returnedString, bufferSize, strIniFileName + Chr(0))
         ' Keeps text up to the first null, then strips leading and trailing spaces.
-        wV1 = Trim(Left(wV1, InStr(wV1, Chr(0)) - 1))
+        returnedString = Trim(Left(returnedString, InStr(returnedString, Chr(0)) - 1))
         'コピー
-        If wV1 = "ERR" Then
+        If returnedString = missingMark Then
             ' A missing key is written back with the default so later reads find it. The write
             ' result is not checked.
             fncWriteValueString(strWkKbn, strWkKey, defaultValue, strIniFileName)
             fncSysIniRead = defaultValue
         Else
-            fncSysIniRead = wV1
+            fncSysIniRead = returnedString
         End If
     End Function
 
@@ -180,11 +180,7 @@ Module Tools
     ''' Returns the Win32 result, where zero means the write failed.
     ''' </summary>
     Public Function fncWriteValueString(garSection As String, garKey As String, garValue As String, garFileName As String) As Integer
-        Dim wResult As Integer   ''作業用
-
-        wResult = WritePrivateProfileString(garSection, garKey, garValue, garFileName)
-        fncWriteValueString = wResult
-
+        fncWriteValueString = WritePrivateProfileString(garSection, garKey, garValue, garFileName)
     End Function
 
 
