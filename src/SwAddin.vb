@@ -112,14 +112,14 @@ Public Class SwAddin
     Public Function ConnectToSW(ByVal ThisSW As Object, ByVal Cookie As Integer) As Boolean Implements SolidWorks.Interop.swpublished.SwAddin.ConnectToSW
         Dim strMessages As String
         Dim AVersion As Double
-        Dim endate As Date
+        Dim lastRejectedDate As Date
 
-        Dim itemIndex As Integer
-        Dim menuCheck As Object
+        Dim subMenuCount As Integer
+        Dim subMenus As Object
 
         iSwApp = CType(ThisSW, SldWorks)
         addinID = Cookie
-        endate = DefautDate
+        lastRejectedDate = DefautDate
 
         '//Setup callbacks
         iSwApp.SetAddinCallbackInfo(0, Me, addinID)
@@ -133,8 +133,8 @@ Public Class SwAddin
             ' If the last rejection was recorded 0.5 to 30 seconds ago, this returns False
             ' silently, so back-to-back load attempts don't repeat the warning.
             If Reg IsNot Nothing Then
-                endate = CDate(CStr(Reg.GetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))))
-                TotalSecond = CDate(Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss")) - endate
+                lastRejectedDate = CDate(CStr(Reg.GetValue("99", Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss"))))
+                TotalSecond = CDate(Format(My.Computer.Clock.LocalTime, "yyyy'/'MM'/'dd HH':'mm':'ss")) - lastRejectedDate
                 If TotalSecond.TotalSeconds >= 0.5 And TotalSecond.TotalSeconds <= 30 Then
                     ConnectToSW = False
                     Exit Function
@@ -168,20 +168,20 @@ Public Class SwAddin
         End If
 
         'メニューとツールバーを追加
-        iSwApp.AddMenuItem4(0, addinID, "穴寸法テキスト編集ツール@コレクションキットR", 0, "EditCalloutFormat", "", TOOLNAME, "")
+        iSwApp.AddMenuItem4(swDocumentTypes_e.swDocNONE, addinID, "穴寸法テキスト編集ツール@コレクションキットR", 0, "EditCalloutFormat", "", TOOLNAME, "")
 
         ' Ckit.g_AddinMenuSW = 1 means the shared licence menus still need adding.
         Ckit.g_AddinMenuSW = 1 ''表示
 
         ' An add-in loaded earlier may already have built this submenu. Finding its licence-return
         ' entry prevents adding the licence items twice.
-        itemIndex = iSwApp.Frame.GetSubMenuCount(swDocumentTypes_e.swDocNONE, "コレクションキットR")
+        subMenuCount = iSwApp.Frame.GetSubMenuCount(swDocumentTypes_e.swDocNONE, "コレクションキットR")
 
-        If (itemIndex > 0) Then
-            menuCheck = iSwApp.Frame.GetSubMenus(swDocumentTypes_e.swDocNONE, "コレクションキットR")
+        If (subMenuCount > 0) Then
+            subMenus = iSwApp.Frame.GetSubMenus(swDocumentTypes_e.swDocNONE, "コレクションキットR")
             Dim myIndex As Integer
-            For myIndex = 0 To itemIndex - 1
-                If (menuCheck(myIndex) = "ライセンス返却") Then
+            For myIndex = 0 To subMenuCount - 1
+                If (subMenus(myIndex) = "ライセンス返却") Then
                     Ckit.g_AddinMenuSW = 0
                     Exit For
                 End If
@@ -189,11 +189,11 @@ Public Class SwAddin
         End If
 
         If (Ckit.g_AddinMenuSW = 1) Then
-            iSwApp.AddMenuItem3(0, addinID, "@コレクションキットR", -1, "", "", "コレクションキットR", "")
+            iSwApp.AddMenuItem3(swDocumentTypes_e.swDocNONE, addinID, "@コレクションキットR", -1, "", "", "コレクションキットR", "")
             ' Callback names must match public Subs on this class, which SolidWorks resolves
             ' through SetAddinCallbackInfo.
-            iSwApp.AddMenuItem3(0, addinID, "ライセンス返却@コレクションキットR", -1, "PririmexLHenkyaku", "", "コレクションキット", "")
-            iSwApp.AddMenuItem3(0, addinID, "残日数表示@コレクションキットR", -1, "PririmexLkcheck", "", "コレクションキット", "")
+            iSwApp.AddMenuItem3(swDocumentTypes_e.swDocNONE, addinID, "ライセンス返却@コレクションキットR", -1, "PririmexLHenkyaku", "", "コレクションキット", "")
+            iSwApp.AddMenuItem3(swDocumentTypes_e.swDocNONE, addinID, "残日数表示@コレクションキットR", -1, "PririmexLkcheck", "", "コレクションキット", "")
         End If
 
 
@@ -205,7 +205,7 @@ Public Class SwAddin
     ''' </summary>
     Public Function DisconnectFromSW() As Boolean Implements SolidWorks.Interop.swpublished.SwAddin.DisconnectFromSW
         'メニューとツールバーを除去
-        iSwApp.RemoveMenu(0, "ライセンス返却@コレクションキットR", "")
+        iSwApp.RemoveMenu(swDocumentTypes_e.swDocNONE, "ライセンス返却@コレクションキットR", "")
 
         DisconnectFromSW = True
     End Function
