@@ -101,7 +101,7 @@ Public Class FormMain
         'はめあい
         Dim HAMEAI_0 As String() = {Tools.HAMEAI_USER, Tools.HAMEAI_SUKIMA, Tools.HAMEAI_TYUKAN, Tools.HAMEAI_SHIMARI}
         '押出しタイプ：穴の場合
-        Dim NEJI_3 As String() = {Tools.OSHIDASHI_BLIND, Tools.OSHIDASHI_ZENKANTSU}
+        Dim OSHIDASHI_0 As String() = {Tools.OSHIDASHI_BLIND, Tools.OSHIDASHI_ZENKANTSU}
         '押出しタイプ：ねじ穴の場合
         Dim NEJI_4 As String() = {Tools.NEJI_BLIND, Tools.NEJI_ZENKANTSU}
 
@@ -127,7 +127,7 @@ Public Class FormMain
         ComboBox4_hameai.Enabled = False
         '押出し状態
         ComboBox5_oshidashi.Items.Clear()
-        ComboBox5_oshidashi.Items.AddRange(NEJI_3)
+        ComboBox5_oshidashi.Items.AddRange(OSHIDASHI_0)
         ComboBox5_oshidashi.SelectedIndex = -1
         ComboBox5_oshidashi.Enabled = False
         'ねじ
